@@ -1,0 +1,40 @@
+Imports System.Runtime.InteropServices.WindowsRuntime
+
+Module Program
+    Public Declare Function FindWinexClass Lib "user32" Alias "FindWindowExA" (ByVal long1 As Integer, ByVal long2 As Integer, ByVal lpsz1 As String, ByVal lpsz2 As Integer) As Integer
+
+    Public Declare Function SetWindowPos Lib "user32" (ByVal hWnd As Integer, ByVal hWndInsertAfter As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal cx As Integer, ByVal cy As Integer, ByVal wFlags As Integer) As Integer
+    Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hWnd As Integer, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
+
+    Public Const SW_HIDE As Short = 0
+    Public Const SW_SHOW As Short = 5
+    Public Const SWP_NOACTIVATE = &H10
+    Public Const SWP_HIDEWINDOW = &H80
+
+
+    Public Const SW_SHOWNORMAL As Short = 1
+
+    ''' <summary>
+    ''' hWndInsertAfter values for SetWindowPos, not real handles; -1 keeps a window above
+    ''' non-topmost ones, -2 removes that.
+    ''' </summary>
+    Public Const HWND_NOTOPMOST As Short = -2
+    Public Const HWND_TOPMOST As Short = -1
+    ''' <summary>
+    ''' Or both into wFlags to change only z-order, ignoring X, Y, cx and cy.
+    ''' </summary>
+    Public Const SWP_NOMOVE = &H2
+    Public Const SWP_NOSIZE = &H1
+
+    Public Const WM_MOVE = &H3
+    Public Const WM_SIZE = &H5
+    Public Const WM_SIZING = &H214
+    Public Const WM_MOVING = &H216
+
+
+    <STAThread>
+    Sub Main(ByVal args As String())
+
+    End Sub
+
+End Module
