@@ -34,7 +34,16 @@ Module Program
 
     <STAThread>
     Sub Main(ByVal args As String())
-
+        If args.Length = 0 Then
+            Console.Error.WriteLine("Usage: Pho <window class> [off]")
+            Environment.Exit(2)
+        End If
+        Dim hWnd = FindWinexClass(0, 0, args(0), 0)
+        If hWnd = 0 Then
+            Console.Error.WriteLine("No window of class " & args(0))
+            Environment.Exit(1)
+        End If
+        SetWindowPos(hWnd, If(args.Length > 1 AndAlso args(1) = "off", HWND_NOTOPMOST, HWND_TOPMOST), 0, 0, 0, 0, SWP_NOMOVE Or SWP_NOSIZE)
     End Sub
 
 End Module
