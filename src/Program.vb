@@ -1,5 +1,3 @@
-Imports System.Runtime.InteropServices.WindowsRuntime
-
 Module Program
     Public Declare Function FindWinexClass Lib "user32" Alias "FindWindowExA" (ByVal long1 As Integer, ByVal long2 As Integer, ByVal lpsz1 As String, ByVal lpsz2 As Integer) As Integer
 
