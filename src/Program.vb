@@ -1,5 +1,5 @@
 Module Program
-    Public Declare Function FindWinexClass Lib "user32" Alias "FindWindowExA" (ByVal long1 As Integer, ByVal long2 As Integer, ByVal lpsz1 As String, ByVal lpsz2 As Integer) As Integer
+    Public Declare Function FindWinexClass Lib "user32" Alias "FindWindowExA" (ByVal hWndParent As Integer, ByVal hWndChildAfter As Integer, ByVal lpszClass As String, ByVal lpszWindow As Integer) As Integer
 
     Public Declare Function SetWindowPos Lib "user32" (ByVal hWnd As Integer, ByVal hWndInsertAfter As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal cx As Integer, ByVal cy As Integer, ByVal wFlags As Integer) As Integer
     Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hWnd As Integer, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
